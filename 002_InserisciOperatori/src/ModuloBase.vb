@@ -1,0 +1,72 @@
+Imports System.Media
+Imports System.Windows.Forms
+Imports Lib_Bririvex
+
+Module ModuloBase
+
+  Public TitoloEsercizio As String = ""
+  Public ColoreEtichetteBase As Color = Color.AliceBlue
+
+  ''' <summary>
+  ''' Icon and maximised state are set before the Try, so a missing or unreadable "Bigmaus.cur" only
+  ''' leaves the default cursor.
+  ''' </summary>
+  Public Sub ImpostaForm(ByRef QualeForm As Form)
+
+    QualeForm.Icon = FormAvvio.Icon
+    QualeForm.WindowState = FormWindowState.Maximized
+
+    Try
+
+      QualeForm.Cursor = New System.Windows.Forms.Cursor("Bigmaus.cur")
+
+      ' Only direct children of the form get the cursor; controls nested inside containers keep
+      ' their own.
+      For Each ctr As Control In QualeForm.Controls
+
+        ctr.Cursor = New System.Windows.Forms.Cursor("Bigmaus.cur")
+
+      Next
+
+    Catch ex As Exception
+
+    End Try
+
+  End Sub
+
+  Public Sub SuonoSi()
+
+    Try
+      Dim suono = New clsSuoni()
+      suono.FileName = Application.StartupPath & "\suoni\si.wav"
+      suono.PlaySync()
+    Catch ex As Exception
+
+    End Try
+
+  End Sub
+  Public Sub SuonoNo()
+
+    Try
+      Dim suono = New clsSuoni()
+      suono.FileName = Application.StartupPath & "\suoni\no.wav"
+      suono.PlaySync()
+    Catch ex As Exception
+
+    End Try
+
+  End Sub
+
+  Public Sub SuonoIns()
+
+    Try
+      Dim suono = New clsSuoni()
+      suono.FileName = Application.StartupPath & "\suoni\ins.wav"
+      suono.PlaySync()
+    Catch ex As Exception
+
+    End Try
+
+  End Sub
+
+End Module
