@@ -3,7 +3,7 @@ Public Class FormAvvio
         MyBase.OnPaint(e)
 
         ' Chiamata al metodo condiviso
-        Lib_Bririvex.clsColoriForm.SfumaFormOrizzontale(Lib_Bririvex.clsColoriForm.QualiColori.Giallo_Verde, Me, e.Graphics)
+        Lib_Bririvex.clsColoriForm.SfumaFormOrizzontale(Lib_Bririvex.clsColoriForm.QualiColori.YellowGreenDarkGreen, Me, e.Graphics)
     End Sub
 
     Private Sub FormAvvio_Load(sender As Object, e As EventArgs) Handles MyBase.Load

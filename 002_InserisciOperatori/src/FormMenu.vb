@@ -6,7 +6,7 @@ Imports Lib_Bririvex.clsColoriForm
 Public Class FormMenu
 
   Protected Overrides Sub OnPaint(e As PaintEventArgs)
-    SfumaFormOrizzontale(clsColoriForm.QualiColori.BlueOscuro, Me, e.Graphics)
+    SfumaFormOrizzontale(clsColoriForm.QualiColori.AquaDarkBlue, Me, e.Graphics)
   End Sub
 
   Private Sub FormMenu_Load(sender As Object, e As EventArgs) Handles MyBase.Load
@@ -26,7 +26,7 @@ Public Class FormMenu
   End Sub
 
   Private Sub mnuAbout_Click(sender As Object, e As EventArgs) Handles mnuAbout.Click
-    clsInformazioni.InformazioniMie("Calcolo rapido: inserisci gli operatori", "versione 2.0", clsInformazioni.QualiColori.Blu, False)
+    clsInformazioni.InformazioniMie("Calcolo rapido: inserisci gli operatori", "versione 2.0", clsInformazioni.QualiColori.BluRoyal, False)
   End Sub
 
   Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click

@@ -5,7 +5,12 @@ Imports Lib_Bririvex
 Module ModuloBase
 
   Public TitoloEsercizio As String = ""
+  Public RadiceReport As String = "" ' Utile in seguito per discriminare il materiale di consultazione
   Public ColoreEtichetteBase As Color = Color.AliceBlue
+
+  ' Contiene il numero del tipo di esercizio corrente, valore numerico che in ogni form andrà impostato e sarà utile
+  ' al momento della registrazione
+  Public QualeEsercizio As Integer = 0
 
   ''' <summary>
   ''' Icon and maximised state are set before the Try, so a missing or unreadable "Bigmaus.cur" only
