@@ -164,8 +164,8 @@ Public Class FormEs03
 
         ' Each subtraction step retries until its running total reaches a floor: at least 3, then
         ' 2, then 1, then 0. Every intermediate total therefore stays non-negative, and the final
-        ' result is 0 or more. Each loop can always end, because drawing 1 keeps the total above
-        ' the next floor. Next(1, 10) yields 1 to 9.
+        ' result is 0 or more. The second step subtracts only from a total of 3 or more, so drawing
+        ' 1 always meets each floor and every loop can end. Next(1, 10) yields 1 to 9.
         TempReale = 0
         ValoreBase = MioRandom.Next(1, 10)
         Val2 = MioRandom.Next(1, 10)
@@ -184,7 +184,7 @@ Public Class FormEs03
 
 
         Val1 = MioRandom.Next(1, 10)
-        Op = MioRandom.Next(2)
+        Op = If(TempReale >= 3, MioRandom.Next(2), 0)
         Dim Temp As Integer = 0
         If Op = 0 Then
             Temp = TempReale + Val1

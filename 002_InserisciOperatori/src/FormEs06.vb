@@ -154,7 +154,7 @@ Public Class FormEs06
             End While
         End If
         NumeroTre = MioRandom.Next(1, 20)
-        NumeroRegola = MioRandom.Next(2)
+        NumeroRegola = If(Somma >= 3, MioRandom.Next(2), 0)
         Ris = 0
         If NumeroRegola = 0 Then
             Ris = Somma + NumeroTre

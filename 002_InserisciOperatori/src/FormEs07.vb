@@ -182,7 +182,7 @@ Public Class FormEs07
 
         ' genero il secondo
         Terzo = MioRandom.Next(1, 10)
-        ChiSe = MioRandom.Next(2)
+        ChiSe = If(Risultato >= 4, MioRandom.Next(2), 0)
 
         Prova = 0
         If ChiSe = 0 Then  '' +

@@ -176,7 +176,7 @@ Public Class FormEs08
         End If
 
         addend3 = MioRandom.Next(1, 20)
-        operatore = MioRandom.Next(2)
+        operatore = If(risultato >= 4, MioRandom.Next(2), 0)
         tot = 0
         If operatore = 0 Then
             tot = risultato + addend3
