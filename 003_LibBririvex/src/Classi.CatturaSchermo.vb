@@ -102,7 +102,10 @@ Public Class clsCatturaSchermo
             MiaImmagine = clsGestioneCartelle.NomeCartellaReport + "img_" + MioNumero.ToString.Trim + ".png"
         Loop
         Dim MiaFoto As Bitmap = CatturaSchermo(Larghezza, Altezza, x, y)
-        MiaFoto.Save(MiaImmagine)
+        ' Attraverso un flusso: sotto Mono, MONO_IOMAP traduce i "\" dei percorsi per i file ma non per il Save di GDI+
+        Using Flusso As New FileStream(MiaImmagine, FileMode.Create)
+            MiaFoto.Save(Flusso, ImageFormat.Png)
+        End Using
         If ApriImmagine Then
             ' Opens the file with the program associated with .png.
             Process.Start(MiaImmagine)
@@ -126,7 +129,9 @@ Public Class clsCatturaSchermo
             MiaFoto.MakeTransparent(ColoreTrasparente)
         End If
 
-        MiaFoto.Save(MiaImmagine)
+        Using Flusso As New FileStream(MiaImmagine, FileMode.Create)
+            MiaFoto.Save(Flusso, ImageFormat.Png)
+        End Using
 
     End Sub
 
