@@ -24,13 +24,13 @@ Public Class clsOO_Testo
         Dim Cartelle As New List(Of String)(Environment.GetEnvironmentVariable("PATH").Split(Path.PathSeparator))
         If Environment.OSVersion.Platform = PlatformID.Win32NT Then
             For Each Programmi As String In {Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles), Environment.GetFolderPath(Environment.SpecialFolder.ProgramFilesX86)}
-                For Each Nome As String In {"OpenOffice*", "LibreOffice*"}
-                    If Directory.Exists(Programmi) Then
+                If Directory.Exists(Programmi) Then
+                    For Each Nome As String In {"OpenOffice*", "LibreOffice*"}
                         For Each Cartella As String In Directory.GetDirectories(Programmi, Nome)
                             Cartelle.Add(Cartella & "\program")
                         Next
-                    End If
-                Next
+                    Next
+                End If
             Next
         End If
 
