@@ -45,6 +45,15 @@ Public Module Interfaccia
         Return Application.OpenForms.OfType(Of T).FirstOrDefault(Function(F) F.Visible AndAlso Not F.IsDisposed)
     End Function
 
+    ' A new temporary folder holding an executable shell script of that name, for PATH
+    Public Function CartellaConScript(ByVal Nome As String, ByVal Corpo As String) As String
+        Dim Cartella As String = Path.Combine(Path.GetTempPath, Path.GetRandomFileName)
+        Directory.CreateDirectory(Cartella)
+        File.WriteAllText(Path.Combine(Cartella, Nome), "#!/bin/sh" & vbLf & Corpo & vbLf)
+        Process.Start("chmod", "+x """ & Path.Combine(Cartella, Nome) & """").WaitForExit()
+        Return Cartella
+    End Function
+
     ' A Friend member (control or menu item) of a form, by name
     Public Function Membro(ByVal Oggetto As Object, ByVal Nome As String) As Object
         Return Oggetto.GetType.GetProperty(Nome, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).GetValue(Oggetto)

@@ -25,11 +25,8 @@ Public Class TestIndicazioni
     <Fact>
     Public Sub IndicazioniDuso_AvviaIlLettoreSulVideo_EPoiRimostraIlMenu()
         ' This test's own MP4Player.exe runs the stand-in and keeps what it prints
-        Dim Cartella As String = Path.Combine(Path.GetTempPath, "lettore_" & Guid.NewGuid.ToString("N"))
+        Dim Cartella As String = CartellaConScript("MP4Player.exe", """" & Path.Combine(Radice, "stubs", "player", "MP4Player.exe") & """ ""$@"" > ""$(dirname ""$0"")/uscita.txt""" & vbLf & "echo $? >> ""$(dirname ""$0"")/uscita.txt""")
         Dim Uscita As String = Path.Combine(Cartella, "uscita.txt")
-        Directory.CreateDirectory(Cartella)
-        File.WriteAllText(Path.Combine(Cartella, "MP4Player.exe"), "#!/bin/sh" & vbLf & """" & Path.Combine(Radice, "stubs", "player", "MP4Player.exe") & """ ""$@"" > """ & Uscita & """" & vbLf & "echo $? >> """ & Uscita & """" & vbLf)
-        Process.Start("chmod", "+x """ & Path.Combine(Cartella, "MP4Player.exe") & """").WaitForExit()
         Try
             Dim MenuVisibile As Boolean
             Assert.Empty(Indicazioni(Cartella & Path.PathSeparator & Environment.GetEnvironmentVariable("PATH"), Sub(Menu) MenuVisibile = Menu.Visible))

@@ -45,12 +45,8 @@ Public Class TestReport
 
     <Fact>
     Public Sub ApriFoglio_SenzaOpenOfficeLoDice_ConOpenOfficeScriveIlDocumentoNelReportELoApre()
-        Dim Cartella As String = Path.Combine(Path.GetTempPath, "soffice_" & Guid.NewGuid.ToString("N"))
-        Dim Finto As String = Path.Combine(Cartella, "soffice")
+        Dim Cartella As String = CartellaConScript("soffice", "printf '%s\n' ""$@"" > ""$(dirname ""$0"")/chiamata.txt""")
         Dim Chiamata As String = Path.Combine(Cartella, "chiamata.txt")
-        Directory.CreateDirectory(Cartella)
-        File.WriteAllText(Finto, "#!/bin/sh" & vbLf & "printf '%s\n' ""$@"" > """ & Chiamata & """" & vbLf)
-        Process.Start("chmod", "+x """ & Finto & """").WaitForExit()
         Dim PathOriginale As String = Environment.GetEnvironmentVariable("PATH")
         Try
             Esegui(Sub()
