@@ -33,6 +33,26 @@ Public Class TestEsercizi
                End Sub)
     End Sub
 
+    ' A pupil goes past the two hundredth exercise of one opening: each is still counted and kept
+    <Theory>
+    <MemberData(NameOf(Esercizi))>
+    Public Sub Esercizio_OltreIlDuecentesimo_ConfermaLoContaETieneOgniEsercizio(ByVal Numero As Integer)
+        Esegui(Sub()
+                   Dim Forma As Form = ApriEsercizio(Numero)
+                   Dim Testi As New List(Of String)
+                   For Volta As Integer = 1 To 201
+                       Dim Esercizio As New Quesito(Forma)
+                       Esercizio.Inserisci(Esercizio.Soluzione)
+                       Assert.Empty(Esercizio.Conferma())
+                       Testi.Add(Esercizio.Testo(Esercizio.Soluzione))
+                       CType(Forma.Controls("PulsanteAvanti"), Button).PerformClick()
+                   Next
+                   Assert.Equal("Esatti: 201", New Quesito(Forma).Punteggio.EtichettaEsatti.Text)
+                   Dim Elenco(,) As String = Forma.GetType.GetField("ElencoAddizioni", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Forma)
+                   Assert.Equal(Testi, Enumerable.Range(1, 201).Select(Function(Riga) Elenco(Riga, 0)))
+               End Sub)
+    End Sub
+
     <Theory>
     <MemberData(NameOf(Esercizi))>
     Public Sub Conferma_RifiutaUnOperatoreMancante_EPerLeUguaglianzeNessunoODueUguali(ByVal Numero As Integer)

@@ -5,7 +5,7 @@ Public Class FormEs01
     Dim QuantiFatti As Integer = 0
     Dim MioRandom As New Random
     ''' <summary>
-    ''' Rows 1 to 200 are used, and row 0 stays empty because QuantiFatti is incremented before any
+    ''' Rows 1 and up are used, and row 0 stays empty because QuantiFatti is incremented before any
     ''' write. Column 0 holds the solved equation and column 1 holds one asterisk per wrong attempt.
     ''' </summary>
     Dim ElencoAddizioni(200, 1) As String
@@ -132,6 +132,7 @@ Public Class FormEs01
         CtrlEsattiErratiOrizzontale1.NessunaFaccia()
 
         QuantiFatti += 1
+        AllargaElenco(ElencoAddizioni, QuantiFatti)
         For A As Integer = 0 To 3
             EtichetteNumeri(A).Text = ""
         Next

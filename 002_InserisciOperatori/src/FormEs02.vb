@@ -129,8 +129,9 @@ Public Class FormEs02
         CtrlEsattiErratiOrizzontale1.NessunaFaccia()
 
         ' The counter moves on before any answer, so row 0 of ElencoAddizioni is never used. A
-        ' skipped exercise leaves an empty row. Numbers above 200 fall outside the array.
+        ' skipped exercise leaves an empty row. Past row 200 the array grows.
         QuantiFatti += 1
+        AllargaElenco(ElencoAddizioni, QuantiFatti)
 
         ' svuota le questioncelle
         For Quale = 0 To NumBase + 1

@@ -6,7 +6,7 @@ Public Class FormEs03
     Dim MioRandom As New Random()
     ''' <summary>
     ''' Rows are indexed by QuantiFatti, which is incremented before its first use. Row 0 stays
-    ''' empty and rows 1 to 200 hold exercises. Column 0 holds the solved equality and column 1 the
+    ''' empty and rows 1 and up hold exercises. Column 0 holds the solved equality and column 1 the
     ''' error stars.
     ''' </summary>
     Dim ElencoAddizioni(200, 1) As String
@@ -152,6 +152,7 @@ Public Class FormEs03
         CtrlEsattiErratiOrizzontale1.NessunaFaccia()
 
         QuantiFatti = QuantiFatti + 1
+        AllargaElenco(ElencoAddizioni, QuantiFatti)
         For I = 0 To NumBase + 1
             EtichetteNumeri(I).Text = ""
         Next

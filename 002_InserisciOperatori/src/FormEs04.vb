@@ -130,6 +130,7 @@ Public Class FormEs04
         PulsanteAvanti.Enabled = False
         CtrlEsattiErratiOrizzontale1.NessunaFaccia()
         QuantiFatti += 1
+        AllargaElenco(ElencoAddizioni, QuantiFatti)
 
         For i As Integer = 0 To 3
             EtichetteNumeri(i).Text = ""

@@ -114,6 +114,7 @@ Public Class FormEs05
         ' Row 0 of ElencoAddizioni is never filled, because the counter rises before the first
         ' exercise is stored.
         QuantiFatti += 1
+        AllargaElenco(ElencoAddizioni, QuantiFatti)
         ' cancello tutto
         For J As Integer = 0 To NumBase + 1
             EtichetteNumeri(J).Text = ""

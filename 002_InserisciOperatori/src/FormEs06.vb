@@ -124,6 +124,7 @@ Public Class FormEs06
         CtrlEsattiErratiOrizzontale1.NessunaFaccia()
         ' QuantiFatti is also the ElencoAddizioni row for this exercise.
         QuantiFatti += 1
+        AllargaElenco(ElencoAddizioni, QuantiFatti)
 
         For Conta = 0 To NumBase + 1
             EtichetteNumeri(Conta).Text = ""

@@ -132,6 +132,7 @@ Public Class FormEs07
 
         ' QuantiFatti is this exercise's row in ElencoAddizioni; row 0 is never written.
         QuantiFatti = QuantiFatti + 1
+        AllargaElenco(ElencoAddizioni, QuantiFatti)
 
         Dim Indice As Integer
 

@@ -128,9 +128,10 @@ Public Class FormEs08
         ButtonConferma.Enabled = True
         PulsanteAvanti.Enabled = False
         CtrlEsattiErratiOrizzontale1.NessunaFaccia()
-        ' Rows of ElencoAddizioni start at 1 because the count rises before each exercise; the
-        ' array has rows only up to 200.
+        ' Rows of ElencoAddizioni start at 1 because the count rises before each exercise; past
+        ' row 200 the array grows.
         QuantiFatti += 1
+        AllargaElenco(ElencoAddizioni, QuantiFatti)
 
         For Quanti As Integer = 0 To NumBase + 1
             EtichetteNumeri(Quanti).Text = ""

@@ -39,6 +39,17 @@ Module ModuloBase
 
   End Sub
 
+  ''' <summary>
+  ''' Quando la riga QualeRiga non sta nell'elenco degli esercizi, ne raddoppia le righe: quelle già
+  ''' scritte restano.
+  ''' </summary>
+  Public Sub AllargaElenco(ByRef Elenco(,) As String, ByVal QualeRiga As Integer)
+    If QualeRiga <= Elenco.GetUpperBound(0) Then Exit Sub
+    Dim NuovoElenco(QualeRiga * 2, Elenco.GetUpperBound(1)) As String
+    Array.Copy(Elenco, NuovoElenco, Elenco.Length)
+    Elenco = NuovoElenco
+  End Sub
+
   Public Sub SuonoSi()
 
     Try
