@@ -114,6 +114,8 @@ Public Class FormEs01
                 Next
             End If
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "Azione annullata")
+            Exit Sub
         End Try
 
 

@@ -105,7 +105,8 @@ Public Class FormEs02
                 ScriviTesto(Str, 0)
             Next Quale
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "Azione annullata")
+            Exit Sub
         End Try
 
         ' stampo o salvo in PDF

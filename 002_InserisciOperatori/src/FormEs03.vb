@@ -125,7 +125,8 @@ Public Class FormEs03
             Next
 
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "Azione annullata")
+            Exit Sub
         End Try
 
         ' Only the PDF path closes the document.

@@ -103,7 +103,8 @@ Public Class FormEs04
             Next
 
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "Azione annullata")
+            Exit Sub
         End Try
         ' The PDF path closes the document; the other path leaves it open.
         If SePdf Then

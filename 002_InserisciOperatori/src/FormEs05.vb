@@ -94,9 +94,10 @@ Public Class FormEs05
                 clsOO_Testo.ScriviTesto(LineaDaScrivere, 0)
             Next J
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "Azione annullata")
+            Exit Sub
         End Try
-        ' Exit Sub above skips saving when OpenOffice is missing. Saving still runs when the empty
-        ' Catch has swallowed an error from the steps above.
+        ' Exit Sub above skips saving when OpenOffice is missing or a step above has failed.
         If SePdf Then
             clsOO_Testo.SalvaPDF()
             clsOO_Testo.ChiudiDocumento()

@@ -98,6 +98,8 @@ Public Class FormEs06
             Next
 
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "Azione annullata")
+            Exit Sub
         End Try
 
         ' The PDF is closed after saving. The office document is saved and left open.

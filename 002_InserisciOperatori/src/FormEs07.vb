@@ -110,7 +110,8 @@ Public Class FormEs07
                 clsOO_Testo.ScriviTesto(sTmp, 0)
             Next
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "Azione annullata")
+            Exit Sub
         End Try
 
         If SePdf = True Then

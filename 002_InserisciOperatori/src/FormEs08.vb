@@ -112,6 +112,8 @@ Public Class FormEs08
                 clsOO_Testo.ScriviTesto(Temp, 0)
             Next
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "Azione annullata")
+            Return
         End Try
 
         If SePdf Then
