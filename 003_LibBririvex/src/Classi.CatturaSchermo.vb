@@ -71,6 +71,7 @@ Public Class clsCatturaSchermo
         ' This copies from SecondoScreenPoint, in screen coordinates, into the top-left corner of
         ' the bitmap.
         OutPutSpazioReale.CopyFromScreen(SecondoScreenPoint, Point.Empty, DestinationSize)
+        OutPutSpazioReale.Dispose()
 
         'renderizzo
         Return OutPutImmagineReale
@@ -106,6 +107,7 @@ Public Class clsCatturaSchermo
         Using Flusso As New FileStream(MiaImmagine, FileMode.Create)
             MiaFoto.Save(Flusso, ImageFormat.Png)
         End Using
+        MiaFoto.Dispose()
         If ApriImmagine Then
             ' Opens the file with the program associated with .png.
             Process.Start(MiaImmagine)
@@ -132,6 +134,7 @@ Public Class clsCatturaSchermo
         Using Flusso As New FileStream(MiaImmagine, FileMode.Create)
             MiaFoto.Save(Flusso, ImageFormat.Png)
         End Using
+        MiaFoto.Dispose()
 
     End Sub
 

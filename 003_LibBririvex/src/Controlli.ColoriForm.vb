@@ -243,8 +243,9 @@ Public Class clsColoriForm
         ' X stays 0 at both ends, so the colour changes only with y. It goes from MiaParteAlta at
         ' the top towards MiaParteBassa at the bottom.
         MioPennello = New System.Drawing.Drawing2D.LinearGradientBrush(New Point(0, 0), New Point(0, QualeForm.Height), MiaParteAlta, MiaParteBassa)
-        ' The brush and MioGraphics are not disposed here, and the surface stays the caller's.
+        ' MioGraphics is not disposed here: the surface stays the caller's.
         MioGraphics.FillRectangle(MioPennello, QualeForm.ClientRectangle)
+        MioPennello.Dispose()
 
         ' cambio il colore dell'etichetta con il titolo del programma
         Dim MyControlli As Control

@@ -13,7 +13,7 @@ Public Class clsInformazioni
     End Enum
 
     ''' <summary>
-    ''' ATTENZIONE: dopo aver chiamato questo metodo, occorre eliminare la variabile 
+    ''' Mostra la finestra delle informazioni e la elimina quando viene chiusa
     ''' </summary>
     ''' <param name="NomeSoftware">indica il nome per il software</param>
     ''' <param name="Colori">indica i colori che caratterizzano lo sfondo del form e gli elementi che lo compongono</param>
@@ -83,6 +83,7 @@ Public Class clsInformazioni
         FormInfo.LabelInfo.Text = Testo
         ' The dialog is modal: the call returns only after it is closed.
         FormInfo.ShowDialog()
+        FormInfo.Dispose()
 
     End Sub
 
