@@ -42,9 +42,10 @@ Public Class TestEsercizi
                    Dim Testi As New List(Of String)
                    For Volta As Integer = 1 To 201
                        Dim Esercizio As New Quesito(Forma)
-                       Esercizio.Inserisci(Esercizio.Soluzione)
+                       Dim Segni() As String = Esercizio.Soluzione
+                       Esercizio.Inserisci(Segni)
                        Assert.Empty(Esercizio.Conferma())
-                       Testi.Add(Esercizio.Testo(Esercizio.Soluzione))
+                       Testi.Add(Esercizio.Testo(Segni))
                        CType(Forma.Controls("PulsanteAvanti"), Button).PerformClick()
                    Next
                    Assert.Equal("Esatti: 201", New Quesito(Forma).Punteggio.EtichettaEsatti.Text)
