@@ -87,7 +87,7 @@ Public Class FormEs03
     Private Sub StampaScheda(ByVal SePdf As Boolean)
         'E' la stessa routine a prescindere dai quesiti che sono a risposta multipla o scelta aperta.
         'Entrambi possono esssere aggregati in una ListBox
-        Dim TestoDomanda As String
+        Dim StringaEsiti As String
         Dim I As Integer
         Dim NuovaRiga As String
 
@@ -111,8 +111,8 @@ Public Class FormEs03
 
             'Ora creo l'intestazione dael tabella che rappresenta il quesito completo
             'Devo mettere in alto esatto o errato
-            TestoDomanda = CtrlEsattiErratiOrizzontale1.EtichettaEsatti.Text & " - " & CtrlEsattiErratiOrizzontale1.EtichettaErrati.Text
-            clsOO_Testo.ScriviTesto(TestoDomanda, 0)
+            StringaEsiti = CtrlEsattiErratiOrizzontale1.EtichettaEsatti.Text & " - " & CtrlEsattiErratiOrizzontale1.EtichettaErrati.Text
+            clsOO_Testo.ScriviTesto(StringaEsiti, 0)
 
 
             For I = 1 To QuantiFatti
@@ -369,22 +369,22 @@ Public Class FormEs03
         Dim RisCorrente As Integer
 
         RisCorrente = 0
-        Dim SchifoDallermit As Boolean = False
+        Dim HoTrovatoLuguale As Boolean = False
         For I = 0 To NumBase
             Select Case EtichetteOperatori(I).Text
                 Case "+"
-                    If SchifoDallermit = True Then
+                    If HoTrovatoLuguale = True Then
                         RisCorrente = RisCorrente + CInt(EtichetteNumeri(I + 1).Text)
                     End If
 
                 Case "-"
-                    If SchifoDallermit = True Then
+                    If HoTrovatoLuguale = True Then
                         RisCorrente = RisCorrente - CInt(EtichetteNumeri(I + 1).Text)
                     End If
 
                 Case "="
                     'Devo muovere la prima etichetta
-                    SchifoDallermit = True
+                    HoTrovatoLuguale = True
                     RisCorrente = RisCorrente + CInt(EtichetteNumeri(I + 1).Text)
             End Select
         Next

@@ -141,7 +141,7 @@ Public Class FormEs04
             EtichetteOperatori(i).Tag = "0"
         Next
 
-        Dim A, R, RaddoppiaNum As Integer
+        Dim A, R, Risultato As Integer
         Dim A1, A2, A3 As Integer
         R = 0
         ' Next(1, 20) gives 1 to 19. For example, 12 - 5 = 7, then 7 + 3 = 10, shown as "12 5 3
@@ -167,16 +167,16 @@ Public Class FormEs04
         'creo il terzo elemento
         A3 = MioRandom.Next(1, 20)
         A = MioRandom.Next(2)
-        RaddoppiaNum = 0
+        Risultato = 0
         If A = 0 Then
-            RaddoppiaNum = R + A3
+            Risultato = R + A3
         Else
-            RaddoppiaNum = R - A3
+            Risultato = R - A3
 
             'nel caso di segno diverso devo evitare il risultato negativo
-            While RaddoppiaNum < 0
+            While Risultato < 0
                 A3 = MioRandom.Next(1, 20)
-                RaddoppiaNum = R - A3
+                Risultato = R - A3
             End While
         End If
 
@@ -184,13 +184,13 @@ Public Class FormEs04
         ' The reversed layout puts the result first, so the correct placement becomes "R = A3 ± A2
         ' ± A1".
         If A = 0 Then
-            R = RaddoppiaNum
+            R = Risultato
             EtichetteNumeri(0).Text = A1
             EtichetteNumeri(1).Text = A2
             EtichetteNumeri(2).Text = A3
             EtichetteNumeri(3).Text = R
         Else
-            R = RaddoppiaNum
+            R = Risultato
             EtichetteNumeri(3).Text = A1
             EtichetteNumeri(2).Text = A2
             EtichetteNumeri(1).Text = A3

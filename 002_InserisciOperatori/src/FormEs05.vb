@@ -35,17 +35,17 @@ Public Class FormEs05
 
     Private Function RecuperaLabel(ByVal NumeroMatrice As Integer) As Label
         Dim C As Control
-        Dim LOK As Label = Nothing
+        Dim LabelTrovata As Label = Nothing
         For Each C In Me.Controls
             If TypeOf C Is Label Then
                 ' This returns Nothing when no label has that name, so ImpostaMatrici depends on
                 ' Label0 to Label4 and Label11 to Label14 existing on the form.
                 If C.Name = "Label" + NumeroMatrice.ToString.Trim Then
-                    LOK = CType(C, Label)
+                    LabelTrovata = CType(C, Label)
                 End If
             End If
         Next C
-        Return LOK
+        Return LabelTrovata
     End Function
 
     Private Sub Me_Shown(sender As Object, e As EventArgs) Handles Me.Shown
@@ -80,8 +80,8 @@ Public Class FormEs05
             clsOO_Testo.CreaDocumentoNascosto()
             clsOO_Testo.InserisciData()
             clsOO_Testo.InserisciTitolo(TitoloEsercizio)
-            Dim RiffonRisultati As String = CtrlEsattiErratiOrizzontale1.EtichettaEsatti.Text + " - " + CtrlEsattiErratiOrizzontale1.EtichettaErrati.Text
-            clsOO_Testo.ScriviTesto(RiffonRisultati, 0)
+            Dim RigaRisultati As String = CtrlEsattiErratiOrizzontale1.EtichettaEsatti.Text + " - " + CtrlEsattiErratiOrizzontale1.EtichettaErrati.Text
+            clsOO_Testo.ScriviTesto(RigaRisultati, 0)
             Dim LineaDaScrivere As String
             ' The current exercise is included even if it is not solved yet, and its text column
             ' is then empty.

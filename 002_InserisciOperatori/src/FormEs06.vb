@@ -70,7 +70,7 @@ Public Class FormEs06
     Private Sub StampaScheda(ByVal SePdf As Boolean)
         Dim PrimaRiga As String
         Dim Conta As Integer
-        Dim TestoPrimaRiga As String
+        Dim NuovaRiga As String
 
         Try
             clsOO_Testo.ControllaPresenzaOpenOffice()
@@ -90,11 +90,11 @@ Public Class FormEs06
             ' no equation text. Avanti stays disabled until a correct answer, so every earlier row
             ' holds a solved equation.
             For Conta = 1 To QuantiFatti
-                TestoPrimaRiga = ElencoAddizioni(Conta, 0)
+                NuovaRiga = ElencoAddizioni(Conta, 0)
                 If ElencoAddizioni(Conta, 1) > "" Then
-                    TestoPrimaRiga = TestoPrimaRiga + " (" + ElencoAddizioni(Conta, 1) + ")"
+                    NuovaRiga = NuovaRiga + " (" + ElencoAddizioni(Conta, 1) + ")"
                 End If
-                clsOO_Testo.ScriviTesto(TestoPrimaRiga, 0)
+                clsOO_Testo.ScriviTesto(NuovaRiga, 0)
             Next
 
         Catch ex As Exception
@@ -247,7 +247,7 @@ Public Class FormEs06
 
     Private Sub ButtonConferma_Click(sender As Object, e As EventArgs) Handles ButtonConferma.Click
         Dim Conta As Integer
-        Dim Somma As Integer
+        Dim QuantiUguali As Integer
         Dim Secondo As Integer
         Dim Primo As Integer
         Dim MioConta As Integer
@@ -262,17 +262,17 @@ Public Class FormEs06
             End If
         Next
 
-        Somma = 0
+        QuantiUguali = 0
         For Conta = 0 To NumBase
             If EtichetteOperatori(Conta).Text = "=" Then
-                Somma += 1
+                QuantiUguali += 1
             End If
         Next
-        If Somma = 0 Then
+        If QuantiUguali = 0 Then
             MsgBox("Non hai inserito il segno =")
             Exit Sub
         End If
-        If Somma > 1 Then
+        If QuantiUguali > 1 Then
             MsgBox("Devi inserire solo una volta il segno =")
             Exit Sub
         End If

@@ -164,11 +164,11 @@ Public Class FormEs07
         Primo = MioRandom.Next(1, 10)
         Secondo = MioRandom.Next(1, 10)
 
-        Dim ChiSe As Integer = MioRandom.Next(2)
+        Dim Segno As Integer = MioRandom.Next(2)
 
 
         Dim Prova As Integer = 0
-        If ChiSe = 0 Then  '' +
+        If Segno = 0 Then  '' +
             Risultato = Primo + Secondo
         Else
             Risultato = Primo - Secondo
@@ -184,10 +184,10 @@ Public Class FormEs07
 
         ' genero il secondo
         Terzo = MioRandom.Next(1, 10)
-        ChiSe = If(Risultato >= 4, MioRandom.Next(2), 0)
+        Segno = If(Risultato >= 4, MioRandom.Next(2), 0)
 
         Prova = 0
-        If ChiSe = 0 Then  '' +
+        If Segno = 0 Then  '' +
             Prova = Risultato + Terzo
 
         Else
@@ -202,10 +202,10 @@ Public Class FormEs07
 
         ' genero il terzo
         Quarto = MioRandom.Next(1, 10)
-        ChiSe = MioRandom.Next(2)
+        Segno = MioRandom.Next(2)
 
         Prova = 0
-        If ChiSe = 0 Then  '' +
+        If Segno = 0 Then  '' +
             Prova = Risultato + Quarto
 
         Else
@@ -221,10 +221,10 @@ Public Class FormEs07
 
         ' genero il quarto
         Quinto = Risultato
-        ChiSe = MioRandom.Next(2)
+        Segno = MioRandom.Next(2)
 
         Prova = 0
-        If ChiSe = 0 Then  '' +
+        If Segno = 0 Then  '' +
             Prova = Risultato + Quinto
 
         Else

@@ -47,16 +47,16 @@ Public Class FormEs08
     ''' </summary>
     ''' <remarks>Se non trova una label con quel numero restituisce nothing.</remarks>
     Private Function RecuperaLabel(ByVal NumeroMatrice As Integer) As Label
-        Dim LabelSilver As Label = Nothing
+        Dim LabelTrovata As Label = Nothing
         Dim oggetto As Control
         For Each oggetto In Me.Controls
             If TypeOf oggetto Is Label Then
                 ' Only direct children of the form are searched; a label inside a container is not
                 ' found and Nothing is returned.
-                If oggetto.Name = "Label" & NumeroMatrice.ToString.Trim Then LabelSilver = CType(oggetto, Label)
+                If oggetto.Name = "Label" & NumeroMatrice.ToString.Trim Then LabelTrovata = CType(oggetto, Label)
             End If
         Next
-        Return LabelSilver
+        Return LabelTrovata
     End Function
 
     Private Sub Me_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Shown
