@@ -186,17 +186,15 @@ Public Class FormEs01
         ' For example, 7 + 3 - 4 = 6 may appear as 6 4 3 7, which is solved by 6 + 4 = 3 + 7.
         S = MioRandom.Next(2)
         If S = 0 Then
-            Somma = Risultato
             EtichetteNumeri(0).Text = D1
             EtichetteNumeri(1).Text = D2
             EtichetteNumeri(2).Text = D3
-            EtichetteNumeri(3).Text = Somma
+            EtichetteNumeri(3).Text = Risultato
         Else
-            Somma = Risultato
             EtichetteNumeri(3).Text = D1
             EtichetteNumeri(2).Text = D2
             EtichetteNumeri(1).Text = D3
-            EtichetteNumeri(0).Text = Somma
+            EtichetteNumeri(0).Text = Risultato
         End If
     End Sub
 

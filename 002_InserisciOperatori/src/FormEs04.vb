@@ -181,20 +181,18 @@ Public Class FormEs04
         End If
 
         A = MioRandom.Next(2)
-        ' The reversed layout puts the result first, so the correct placement becomes "R = A3 ± A2
-        ' ± A1".
+        ' The reversed layout puts the result first, so the correct placement becomes "Risultato =
+        ' A3 ± A2 ± A1".
         If A = 0 Then
-            R = Risultato
             EtichetteNumeri(0).Text = A1
             EtichetteNumeri(1).Text = A2
             EtichetteNumeri(2).Text = A3
-            EtichetteNumeri(3).Text = R
+            EtichetteNumeri(3).Text = Risultato
         Else
-            R = Risultato
             EtichetteNumeri(3).Text = A1
             EtichetteNumeri(2).Text = A2
             EtichetteNumeri(1).Text = A3
-            EtichetteNumeri(0).Text = R
+            EtichetteNumeri(0).Text = Risultato
         End If
 
 

@@ -152,15 +152,15 @@ Public Class FormEs05
         operatore = MioRandom.Next(2)
         Dim RisultatoNuovo As Integer = 0
         If operatore = 0 Then
-            RisultatoNuovo = (Risultato) + Inserito3
+            RisultatoNuovo = Risultato + Inserito3
         Else
-            RisultatoNuovo = (Risultato) - Inserito3
+            RisultatoNuovo = Risultato - Inserito3
             ' The running result stays at least 1 here and at least 0 in the third step. Each loop
             ' ends because drawing 1 always satisfies it, as the previous result is at least 2,
             ' then at least 1.
             Do While RisultatoNuovo < 1
                 Inserito3 = MioRandom.Next(1, 20)
-                RisultatoNuovo = (Risultato) - Inserito3
+                RisultatoNuovo = Risultato - Inserito3
             Loop
         End If
         Risultato = RisultatoNuovo
@@ -168,12 +168,12 @@ Public Class FormEs05
         operatore = MioRandom.Next(2)
         RisultatoNuovo = 0
         If operatore = 0 Then
-            RisultatoNuovo = (Risultato) + Inserito4
+            RisultatoNuovo = Risultato + Inserito4
         Else
-            RisultatoNuovo = (Risultato) - Inserito4
+            RisultatoNuovo = Risultato - Inserito4
             Do While RisultatoNuovo < 0
                 Inserito4 = MioRandom.Next(1, 20)
-                RisultatoNuovo = (Risultato) - Inserito4
+                RisultatoNuovo = Risultato - Inserito4
             Loop
         End If
         Risultato = RisultatoNuovo

@@ -250,10 +250,6 @@ Public Class FormEs06
         Dim QuantiUguali As Integer
         Dim Secondo As Integer
         Dim Primo As Integer
-        Dim MioConta As Integer
-        Dim Esatto As Boolean
-        Dim RigaNumero As Integer
-        Dim ColonnaNumero As Integer
 
         For Conta = 0 To NumBase
             If EtichetteOperatori(Conta).Text = "" Then
@@ -291,12 +287,9 @@ Public Class FormEs06
             ' disabled right after, so the row is written only once.
             ElencoAddizioni(QuantiFatti, 0) = ""
             For Conta = 0 To NumBase
-                RigaNumero = QuantiFatti
-                ColonnaNumero = 0
-                ElencoAddizioni(RigaNumero, ColonnaNumero) = ElencoAddizioni(RigaNumero, ColonnaNumero) + EtichetteNumeri(Conta).Text + " " + EtichetteOperatori(Conta).Text + " "
+                ElencoAddizioni(QuantiFatti, 0) = ElencoAddizioni(QuantiFatti, 0) + EtichetteNumeri(Conta).Text + " " + EtichetteOperatori(Conta).Text + " "
             Next
-            ColonnaNumero = 0
-            ElencoAddizioni(QuantiFatti, ColonnaNumero) = ElencoAddizioni(QuantiFatti, ColonnaNumero) + EtichetteNumeri(NumBase + 1).Text
+            ElencoAddizioni(QuantiFatti, 0) = ElencoAddizioni(QuantiFatti, 0) + EtichetteNumeri(NumBase + 1).Text
 
         Else
             ' Column 1 gains one "*" per wrong attempt. The export prints them in brackets after

@@ -260,7 +260,6 @@ Public Class FormEs07
         Dim mioTag As Integer = sender.tag
         ' Clicks cycle 1, 2, 1, ... ("+", "-"), so a click never brings an operator back to blank.
         mioTag = mioTag + 1
-        Dim Stato As Integer
 
         If mioTag = 3 Then
             mioTag = 1
@@ -268,9 +267,7 @@ Public Class FormEs07
 
         sender.Tag = mioTag.ToString.Trim
 
-        Stato = mioTag
-
-        Select Case Stato
+        Select Case mioTag
 
             Case 0
                 sender.text = ""
