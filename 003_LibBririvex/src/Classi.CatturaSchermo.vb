@@ -81,8 +81,6 @@ Public Class clsCatturaSchermo
     Public Shared Function DimensioneSchermo() As Size
 
         Dim DimensionePhysicalSc As New Size
-        Dim SchermoAssoluto As New SupportedScreenSizes
-        Dim MySupportedSizes As String() = SchermoAssoluto.GetSizesAsStrings("")
 
         DimensionePhysicalSc.Width = 1920
         DimensionePhysicalSc.Height = 1080

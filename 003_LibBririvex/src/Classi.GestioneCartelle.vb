@@ -82,9 +82,6 @@ Public Class clsGestioneCartelle
             ' Deletion errors, such as a file in use, are swallowed so the remaining files are
             ' still tried. Subfolders themselves are left in place.
             For Each MyFile As FileInfo In MyDir.GetFiles("*.*", SearchOption.AllDirectories)
-                Dim FileSenzaEstensione As String = Mid(MyFile.Name, 1, Math.Max(Len(MyFile.Name) - 4, 0))
-                FileSenzaEstensione = FileSenzaEstensione.ToLower
-
                 Try
                     Delete(MyFile.FullName)
 
@@ -100,9 +97,6 @@ Public Class clsGestioneCartelle
             ' Matching is by name prefix only, in every subfolder, so root 123456 also takes the
             ' files of root 1234567.
             For Each MyFile As FileInfo In MyDir.GetFiles(RadiceTmp + "*.*", SearchOption.AllDirectories)
-                Dim FileSenzaEstensione As String = Mid(MyFile.Name, 1, Math.Max(Len(MyFile.Name) - 4, 0))
-                FileSenzaEstensione = FileSenzaEstensione.ToLower
-
                 Try
                     Delete(MyFile.FullName)
 
