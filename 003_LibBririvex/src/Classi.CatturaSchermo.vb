@@ -101,11 +101,7 @@ Public Class clsCatturaSchermo
             MiaImmagine = clsGestioneCartelle.NomeCartellaReport + "img_" + MioNumero.ToString.Trim + ".png"
         Loop
         Dim MiaFoto As Bitmap = CatturaSchermo(Larghezza, Altezza, x, y)
-        ' Attraverso un flusso: sotto Mono, MONO_IOMAP traduce i "\" dei percorsi per i file ma non per il Save di GDI+
-        Using Flusso As New FileStream(MiaImmagine, FileMode.Create)
-            MiaFoto.Save(Flusso, ImageFormat.Png)
-        End Using
-        MiaFoto.Dispose()
+        SalvaPng(MiaFoto, MiaImmagine)
         If ApriImmagine Then
             ' Opens the file with the program associated with .png.
             Process.Start(MiaImmagine)
@@ -129,11 +125,19 @@ Public Class clsCatturaSchermo
             MiaFoto.MakeTransparent(ColoreTrasparente)
         End If
 
+        SalvaPng(MiaFoto, MiaImmagine)
+
+    End Sub
+
+    ''' <summary>
+    ''' Salva la foto come PNG e la elimina. Attraverso un flusso: sotto Mono, MONO_IOMAP traduce i "\"
+    ''' dei percorsi per i file ma non per il Save di GDI+.
+    ''' </summary>
+    Private Shared Sub SalvaPng(ByVal MiaFoto As Bitmap, ByVal MiaImmagine As String)
         Using Flusso As New FileStream(MiaImmagine, FileMode.Create)
             MiaFoto.Save(Flusso, ImageFormat.Png)
         End Using
         MiaFoto.Dispose()
-
     End Sub
 
 End Class
